@@ -3,7 +3,7 @@ Imports SFDL.LoaderExtensions
 
 Public Class Ctr_TabPage
 
-    Private Function CheckStateEventGetter(ByVal row As Object) As CheckState
+    Friend Function CheckStateEventGetter(ByVal row As Object) As CheckState
 
         Dim FileItem As OLV_Item
 
@@ -25,7 +25,7 @@ Public Class Ctr_TabPage
 
     End Function
 
-    Private Function CheckStateEventPutter(ByVal row As Object, ByVal newValue As CheckState) As CheckState
+    Friend Function CheckStateEventPutter(ByVal row As Object, ByVal newValue As CheckState) As CheckState
 
         Dim FileItem As OLV_Item = New OLV_Item()
         Dim cur_Session As New SFDLSession()
@@ -194,7 +194,7 @@ Public Class Ctr_TabPage
 
     End Sub
 
-    Private Function ImageUpdateEventImageGetter(ByVal _row_object As Object) As Object
+    Friend Function ImageUpdateEventImageGetter(ByVal _row_object As Object) As Object
 
         Dim ItemRow As OLV_Item = New OLV_Item
         Dim obj As Object = New Object()
