@@ -108,6 +108,13 @@ Namespace BrightIdeasSoftware
 
     Public Class ObjectListView
         Inherits ListView
+        Implements ISupportInitialize
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Public Enum ColumnSelectBehaviour
             None
