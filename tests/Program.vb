@@ -25,6 +25,7 @@ Module Program
                 Console.WriteLine("FAIL " & _test.Name & ": " & ex.InnerException.Message)
             End Try
         Next
+        _form.Dispose()
         Console.WriteLine(String.Format("{0} passed, {1} failed", _passed, _failed))
         Return If(_failed = 0, 0, 1)
     End Function
