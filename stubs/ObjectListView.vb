@@ -157,6 +157,8 @@ Namespace BrightIdeasSoftware
         ' The stand-in keeps its rows in the plain list and draws nothing itself.
         Public Shadows Property VirtualMode As Boolean
         Public Shadows Property OwnerDraw As Boolean
+        ' The check boxes are the list's own, not images of the state image list.
+        Public Shadows Property StateImageList As ImageList
 
         Public Shadows Property ShowGroups As Boolean
             Get

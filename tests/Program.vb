@@ -25,7 +25,7 @@ Module Program
                 Console.WriteLine("FAIL " & _test.Name & ": " & ex.InnerException.Message)
             End Try
         Next
-        _form.Dispose()
+        _form.Close()
         Console.WriteLine(String.Format("{0} passed, {1} failed", _passed, _failed))
         Return If(_failed = 0, 0, 1)
     End Function
@@ -51,6 +51,55 @@ Module Program
         Return _file
     End Function
 
+    ''' <summary>Answers each dialog (InputBox or MessageBox) until disposed: fills its text boxes with _text, clicks _button, adds the dialog's title to _titles.</summary>
+    Private Function AnswerDialogs(ByVal _text As String, ByVal _button As String, Optional ByVal _titles As List(Of String) = Nothing) As Timer
+        Dim _timer As New Timer With {.Interval = 300}
+        AddHandler _timer.Tick, Sub()
+                                    For Each _dialog As Form In Application.OpenForms.Cast(Of Form).ToList
+                                        If _dialog Is _form Then Continue For
+                                        Dim _controls = AllControls(_dialog).ToList
+                                        For Each _box In _controls.OfType(Of TextBox)
+                                            _box.Text = _text
+                                        Next
+                                        Dim _click = _controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = _button)
+                                        If _click Is Nothing Then Continue For
+                                        _titles?.Add(_dialog.Text)
+                                        _click.PerformClick()
+                                    Next
+                                End Sub
+        _timer.Start()
+        Return _timer
+    End Function
+
+    Private Iterator Function AllControls(ByVal _parent As Control) As IEnumerable(Of Control)
+        For Each _child As Control In _parent.Controls
+            Yield _child
+            For Each _inner In AllControls(_child)
+                Yield _inner
+            Next
+        Next
+    End Function
+
+    Private Function Encrypt(ByVal _text As String, ByVal _password As String) As String
+        Using _aes = Security.Cryptography.Aes.Create
+            _aes.Key = Security.Cryptography.MD5.Create.ComputeHash(Text.Encoding.UTF8.GetBytes(_password))
+            Dim _plain As Byte() = Text.Encoding.UTF8.GetBytes(_text)
+            Return Convert.ToBase64String(_aes.IV.Concat(_aes.CreateEncryptor.TransformFinalBlock(_plain, 0, _plain.Length)).ToArray)
+        End Using
+    End Function
+
+    Private Function EncryptedSFDL(ByVal _password As String) As SFDLFile
+        Dim _file As SFDLFile = NewSFDL(Encrypt("127.0.0.1", _password))
+        _file.Encrypted = True
+        _file.Description = Encrypt("Geheim", _password)
+        _file.Uploader = Encrypt("Tester", _password)
+        _file.ConnectionInfo.Username = Encrypt("anonymous", _password)
+        _file.ConnectionInfo.Password = Encrypt("", _password)
+        _file.Packages(0).Name = Encrypt("Paket", _password)
+        _file.Packages(0).FileList.Add(New FTPFile With {.FileName = Encrypt("c.bin", _password), .FileFullPath = Encrypt("/c.bin", _password), .FileSize = 10})
+        Return _file
+    End Function
+
     Public Sub TestStartShowsMainWindowWithMenus()
         Dim _menus = _form.MainMenu.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToList
         Check(_form.Visible, "frm_main not shown")
@@ -66,11 +115,28 @@ Module Program
         Check(_session.OLVItemList.All(Function(i) i.PackageName = "Paket" AndAlso i.Status = OLV_ItemEnums.Status.Wartend), "package/status")
     End Sub
 
-    Public Sub TestOpenBrokenFileAddsNoSession()
-        Dim _path As String = Path.Combine(_work, "broken.sfdl")
-        File.WriteAllText(_path, "kein SFDL")
-        _form.OpenSFDLHelper({_path}, False, True)
+    Public Sub TestOpenEncryptedSFDLAsksPassword()
+        Using AnswerDialogs("geheim", "OK")
+            _form.OpenSFDLHelper({WriteSFDL("encrypted.sfdl", EncryptedSFDL("geheim"))}, False, True)
+        End Using
+        Dim _session As SFDLSession = frm_main.GetSFDLSessionByKey("encrypted.sfdl")
+        Check(_session IsNot Nothing, "no session")
+        Check(_session.SFDLFile.ConnectionInfo.Host = "127.0.0.1" AndAlso _session.OLVItemList.Single.FileName = "c.bin", "not decrypted")
+    End Sub
+
+    Public Sub TestOpenErrorsShowMessageAndOtherFilesStillOpen()
+        Dim _broken As String = Path.Combine(_work, "broken.sfdl")
+        File.WriteAllText(_broken, "kein SFDL")
+        Dim _plain As String = WriteSFDL("other.sfdl", NewSFDL("127.0.0.1", "d.bin"))
+        Dim _titles As New List(Of String)
+        Using AnswerDialogs("falsch", "OK", _titles)
+            _form.OpenSFDLHelper({WriteSFDL("wrong.sfdl", EncryptedSFDL("geheim")), _broken, _plain, _plain}, False, False)
+        End Using
+        Check(_titles.Where(Function(t) t = Global.SFDL.Loader.My.Resources.StringMessages.OpenSFDLFilesGeneralErrorTitle).Count = 2, "errors shown: " & String.Join(",", _titles))
+        Check(frm_main.GetSFDLSessionByKey("wrong.sfdl") Is Nothing, "wrong password opened")
         Check(frm_main.GetSFDLSessionByKey("broken.sfdl") Is Nothing, "broken file opened")
+        Check(frm_main.GetSFDLSessionByKey("other.sfdl") IsNot Nothing, "other file not opened")
+        Check(_form.OLV_Download_Items.Objects.Cast(Of OLV_Item).Count(Function(i) i.FileName = "d.bin") = 1, "same file added twice")
     End Sub
 
 End Module

@@ -46,13 +46,6 @@ Namespace Global.SFDL.Crypto
             End Using
         End Function
 
-        Public Function EncryptString(ByVal _text As String, ByVal _password As String) As String
-            Using _aes As Aes = CreateAes(_password, Nothing)
-                Dim _plain As Byte() = Encoding.UTF8.GetBytes(_text)
-                Return Convert.ToBase64String(_aes.IV.Concat(_aes.CreateEncryptor.TransformFinalBlock(_plain, 0, _plain.Length)).ToArray)
-            End Using
-        End Function
-
         Public Sub DecryptSFDLFile(ByVal _file As LegacyFile.SFDLFile, ByVal _password As String)
             _file.Description = DecryptString(_file.Description, _password)
             _file.Uploader = DecryptString(_file.Uploader, _password)

@@ -305,6 +305,7 @@ Partial Public Class frm_main
             Try
                 Dim _file As SFDLFile = DirectCast(_tools.XMLDeSerialize(New SFDLFile, _path), SFDLFile)
                 If _file.Encrypted Then
+                    NotifyIcon.ShowBalloonTip(5000, My.Resources.StringMessages.OpenSFDLEncryptetToolTipTitle, My.Resources.StringMessages.OpenSFDLEncryptetToolTipMessage, ToolTipIcon.Info)
                     Dim _password As String = InputBox(String.Format(My.Resources.StringMessages.OpenSFDLEncryptetPrompt, Path.GetFileName(_path)), My.Resources.StringMessages.OpenSFDLEncryptetToolTipTitle)
                     Call New SFDLCrypto().DecryptSFDLFile(_file, _password)
                 End If
@@ -322,6 +323,7 @@ Partial Public Class frm_main
     End Sub
 
     Private Sub AddSFDLSession(ByVal _name As String, ByVal _file As SFDLFile)
+        If GetSFDLSessionByKey(_name) IsNot Nothing Then Return
         Dim _session As New SFDLSession With {.SFDLFileName = _name, .SFDLFile = _file}
         For Each _package In _file.Packages
             _group_sort_counter += 1
