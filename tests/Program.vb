@@ -7,6 +7,8 @@ Module Program
 
     Private _work As String = Path.Combine(Path.GetTempPath, "sfdl_tests_" & Process.GetCurrentProcess.Id)
     Private _form As frm_main
+    Private _ftp_server As Process
+    Private _ftp_port As Integer
 
     Function Main() As Integer
         Directory.CreateDirectory(_work)
@@ -26,6 +28,7 @@ Module Program
             End Try
         Next
         _form.Close()
+        If _ftp_server IsNot Nothing Then _ftp_server.Kill()
         Console.WriteLine(String.Format("{0} passed, {1} failed", _passed, _failed))
         Return If(_failed = 0, 0, 1)
     End Function
@@ -100,6 +103,79 @@ Module Program
         Return _file
     End Function
 
+    ''' <summary>Starts Debian's pyftpdlib on 127.0.0.1 once (user "user", password "pass") serving the given files of random bytes.</summary>
+    Private Function ServeFiles(ByVal ParamArray _files As String()) As String
+        Dim _root As String = Path.Combine(_work, "ftp")
+        Directory.CreateDirectory(_root)
+        For Each _name In _files
+            Dim _data(If(_name.StartsWith("big"), 50000000, 3000) - 1) As Byte
+            Call New Random().NextBytes(_data)
+            File.WriteAllBytes(Path.Combine(_root, _name), _data)
+        Next
+        If _ftp_server Is Nothing Then
+            Dim _listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            _listener.Start()
+            _ftp_port = DirectCast(_listener.LocalEndpoint, Net.IPEndPoint).Port
+            _listener.Stop()
+            _ftp_server = Process.Start(New ProcessStartInfo("/usr/bin/python3", String.Format("-m pyftpdlib -i 127.0.0.1 -p {0} -d ""{1}"" -u user -P pass", _ftp_port, _root)) With {.UseShellExecute = False, .RedirectStandardError = True})
+            For _try = 1 To 50
+                Try
+                    Using New Net.Sockets.TcpClient("127.0.0.1", _ftp_port)
+                    End Using
+                    Exit For
+                Catch ex As Net.Sockets.SocketException
+                    Threading.Thread.Sleep(100)
+                End Try
+            Next
+        End If
+        Return _root
+    End Function
+
+    ''' <summary>An SFDL file for the test FTP server with the given files of its root in one package.</summary>
+    Private Function ServerSFDL(ByVal _password As String, ByVal ParamArray _files As String()) As SFDLFile
+        Dim _file As SFDLFile = NewSFDL("127.0.0.1", _files)
+        _file.ConnectionInfo.Port = _ftp_port
+        _file.ConnectionInfo.Username = "user"
+        _file.ConnectionInfo.Password = _password
+        For Each _ftp_file In _file.Packages(0).FileList
+            Dim _served As String = Path.Combine(_work, "ftp", _ftp_file.FileName)
+            _ftp_file.FileSize = If(File.Exists(_served), New FileInfo(_served).Length, 10)
+        Next
+        Return _file
+    End Function
+
+    Private Sub RemoveAllSessions()
+        Using AnswerDialogs("", "Yes")
+            _form.AlleDownloadsEntfernenToolStripMenuItem.PerformClick()
+        End Using
+    End Sub
+
+    ''' <summary>Opens the SFDL file alone in the list, with a new download directory.</summary>
+    Private Function OpenForDownload(ByVal _name As String, ByVal _file As SFDLFile) As SFDLSession
+        RemoveAllSessions()
+        SettingsHelper.GetSettings.DownloadDirectory = Path.Combine(_work, "downloads_" & _name)
+        SettingsHelper.GetSettings.UnRAREnabled = False
+        SettingsHelper.GetSettings.MaxRetry = 1
+        Directory.CreateDirectory(SettingsHelper.GetSettings.DownloadDirectory)
+        _form.OpenSFDLHelper({WriteSFDL(_name & ".sfdl", _file)}, False, True)
+        Return frm_main.GetSFDLSessionByKey(_name & ".sfdl")
+    End Function
+
+    ''' <summary>Clicks Start and waits until the download ends, or clicks Stop after _stop_after seconds; answers dialogs with OK and returns their titles.</summary>
+    Private Function RunDownload(Optional ByVal _stop_after As Double = 60) As List(Of String)
+        Dim _titles As New List(Of String)
+        Dim _until As Date = DateTime.Now.AddSeconds(_stop_after)
+        Using AnswerDialogs("", "OK", _titles)
+            _form.tbl_start_download.PerformClick()
+            While frm_main.GetDownloadRunning() AndAlso DateTime.Now < _until
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            End While
+            If frm_main.GetDownloadRunning() Then _form.tbl_stop_download.PerformClick()
+        End Using
+        Return _titles
+    End Function
+
     Public Sub TestStartShowsMainWindowWithMenus()
         Dim _menus = _form.MainMenu.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToList
         Check(_form.Visible, "frm_main not shown")
@@ -137,6 +213,51 @@ Module Program
         Check(frm_main.GetSFDLSessionByKey("broken.sfdl") Is Nothing, "broken file opened")
         Check(frm_main.GetSFDLSessionByKey("other.sfdl") IsNot Nothing, "other file not opened")
         Check(_form.OLV_Download_Items.Objects.Cast(Of OLV_Item).Count(Function(i) i.FileName = "d.bin") = 1, "same file added twice")
+    End Sub
+
+    Public Sub TestDownloadLoadsCheckedFiles()
+        Dim _root As String = ServeFiles("a.bin", "b.bin", "c.bin")
+        Dim _session As SFDLSession = OpenForDownload("load", ServerSFDL("pass", "a.bin", "b.bin", "c.bin"))
+        _form.OLV_Download_Items.UncheckObject(_session.OLVItemList(2))
+        RunDownload()
+        For Each _item In _session.OLVItemList.Take(2)
+            Check(_item.Status = OLV_ItemEnums.Status.Fertig, _item.FileName & ": " & _item.StatusText)
+            Check(File.ReadAllBytes(frm_main.GetDownloadPath(_item)).SequenceEqual(File.ReadAllBytes(Path.Combine(_root, _item.FileName))), _item.FileName & " differs")
+        Next
+        Check(Not File.Exists(frm_main.GetDownloadPath(_session.OLVItemList(2))), "unchecked file loaded")
+    End Sub
+
+    Public Sub TestDownloadWrongLoginAndMissingFile()
+        ServeFiles("a.bin")
+        Dim _session As SFDLSession = OpenForDownload("login", ServerSFDL("falsch", "a.bin"))
+        RunDownload()
+        Check(_session.OLVItemList(0).StatusText = Global.SFDL.Loader.My.Resources.StringMessages.OLVItemStatusAuthError, "login: " & _session.OLVItemList(0).StatusText)
+        _session = OpenForDownload("missing", ServerSFDL("pass", "fehlt.bin"))
+        RunDownload()
+        Check(_session.OLVItemList(0).StatusText = Global.SFDL.Loader.My.Resources.StringMessages.OLVItemStatusFileNotFound, "missing: " & _session.OLVItemList(0).StatusText)
+    End Sub
+
+    Public Sub TestDownloadSkipsFileAlreadyThere()
+        ServeFiles("a.bin")
+        Dim _session As SFDLSession = OpenForDownload("there", ServerSFDL("pass", "a.bin"))
+        Dim _local As String = frm_main.GetDownloadPath(_session.OLVItemList(0))
+        Directory.CreateDirectory(Path.GetDirectoryName(_local))
+        File.WriteAllBytes(_local, New Byte(2999) {})
+        RunDownload()
+        Check(_session.OLVItemList(0).StatusText = Global.SFDL.Loader.My.Resources.StringMessages.OLVItemStatusFileAlreadyDownloaded, "status: " & _session.OLVItemList(0).StatusText)
+        Check(File.ReadAllBytes(_local).All(Function(b) b = 0), "file loaded again")
+    End Sub
+
+    Public Sub TestStopEndsRunningDownload()
+        ServeFiles("big.bin")
+        Dim _session As SFDLSession = OpenForDownload("stop", ServerSFDL("pass", "big.bin"))
+        RunDownload(0)
+        While ThreadHandler.RunningDownloads > 0
+            Application.DoEvents()
+        End While
+        Check(Not frm_main.GetDownloadRunning(), "still running")
+        Check(Not File.Exists(frm_main.GetDownloadPath(_session.OLVItemList(0))) OrElse New FileInfo(frm_main.GetDownloadPath(_session.OLVItemList(0))).Length < 50000000, "not stopped")
+        Check(_session.OLVItemList(0).StatusText = Global.SFDL.Loader.My.Resources.StringMessages.OLVItemStatusStopped, "status: " & _session.OLVItemList(0).StatusText)
     End Sub
 
 End Module

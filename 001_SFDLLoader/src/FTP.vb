@@ -49,7 +49,7 @@ Namespace Global.SFDL.FTP
 
         Private Function GetStatusText(ByVal _ex As WebException) As String
             Dim _response As FtpWebResponse = TryCast(_ex.Response, FtpWebResponse)
-            If _response Is Nothing Then
+            If _response Is Nothing OrElse _ex.Status = WebExceptionStatus.ConnectFailure Then
                 Return Loader.My.Resources.StringMessages.OLVItemStatusConnectionError
             End If
             Select Case _response.StatusCode
