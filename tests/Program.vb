@@ -176,6 +176,64 @@ Module Program
         Return _titles
     End Function
 
+    ''' <summary>Writes a RAR 5 archive holding one stored file; with a password its data is AES-256 encrypted (no password check value).</summary>
+    Private Sub WriteRar(ByVal _path As String, ByVal _name As String, ByVal _content As Byte(), Optional ByVal _password As String = Nothing)
+        Dim _data As Byte() = _content, _extra As Byte() = {}
+        If _password IsNot Nothing Then
+            Dim _salt(15) As Byte, _iv(15) As Byte
+            Call New Random().NextBytes(_salt)
+            Call New Random().NextBytes(_iv)
+            Using _aes = Security.Cryptography.Aes.Create
+                _aes.Key = New Security.Cryptography.Rfc2898DeriveBytes(Text.Encoding.UTF8.GetBytes(_password), _salt, 1 << 15, Security.Cryptography.HashAlgorithmName.SHA256).GetBytes(32)
+                _aes.IV = _iv
+                _aes.Padding = Security.Cryptography.PaddingMode.Zeros
+                _data = _aes.CreateEncryptor.TransformFinalBlock(_content, 0, _content.Length)
+            End Using
+            Dim _record As Byte() = VInt(1, 0, 0).Concat({CByte(15)}).Concat(_salt).Concat(_iv).ToArray
+            _extra = VInt(_record.Length).Concat(_record).ToArray
+        End If
+        Dim _file_header As Byte() = VInt(2, If(_extra.Length > 0, 3, 2)).Concat(If(_extra.Length > 0, VInt(_extra.Length), New Byte() {})).Concat(VInt(_data.Length, 4, _content.Length, &H20)).
+            Concat(BitConverter.GetBytes(Crc32(_content))).Concat(VInt(0, 0, _name.Length)).Concat(Text.Encoding.UTF8.GetBytes(_name)).Concat(_extra).ToArray
+        Dim _signature As Byte() = {&H52, &H61, &H72, &H21, &H1A, &H7, &H1, &H0}
+        File.WriteAllBytes(_path, _signature.Concat(RarHeader(VInt(1, 0, 0))).Concat(RarHeader(_file_header)).Concat(_data).Concat(RarHeader(VInt(5, 0, 0))).ToArray)
+    End Sub
+
+    Private Function RarHeader(ByVal _body As Byte()) As Byte()
+        Dim _header As Byte() = VInt(_body.Length).Concat(_body).ToArray
+        Return BitConverter.GetBytes(Crc32(_header)).Concat(_header).ToArray
+    End Function
+
+    Private Function VInt(ByVal ParamArray _values As Integer()) As Byte()
+        Dim _out As New List(Of Byte)
+        For Each _value In _values
+            Dim _rest As Integer = _value
+            Do
+                _out.Add(CByte((_rest And &H7F) Or If(_rest > &H7F, &H80, 0)))
+                _rest >>= 7
+            Loop While _rest > 0
+        Next
+        Return _out.ToArray
+    End Function
+
+    Private Function Crc32(ByVal _data As Byte()) As UInteger
+        Dim _crc As UInteger = &HFFFFFFFFUI
+        For Each _byte In _data
+            _crc = _crc Xor _byte
+            For _bit = 1 To 8
+                _crc = If((_crc And 1UI) = 1UI, (_crc >> 1) Xor &HEDB88320UI, _crc >> 1)
+            Next
+        Next
+        Return Not _crc
+    End Function
+
+    Private Sub WaitFor(ByVal _condition As Func(Of Boolean), Optional ByVal _seconds As Double = 30)
+        Dim _until As Date = DateTime.Now.AddSeconds(_seconds)
+        While Not _condition() AndAlso DateTime.Now < _until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
     Public Sub TestStartShowsMainWindowWithMenus()
         Dim _menus = _form.MainMenu.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToList
         Check(_form.Visible, "frm_main not shown")
@@ -258,6 +316,35 @@ Module Program
         Check(Not frm_main.GetDownloadRunning(), "still running")
         Check(Not File.Exists(frm_main.GetDownloadPath(_session.OLVItemList(0))) OrElse New FileInfo(frm_main.GetDownloadPath(_session.OLVItemList(0))).Length < 50000000, "not stopped")
         Check(_session.OLVItemList(0).StatusText = Global.SFDL.Loader.My.Resources.StringMessages.OLVItemStatusStopped, "status: " & _session.OLVItemList(0).StatusText)
+    End Sub
+
+    Public Sub TestDownloadUnpacksArchive()
+        WriteRar(Path.Combine(ServeFiles(), "paket.rar"), "inhalt.txt", Text.Encoding.UTF8.GetBytes("Hallo Welt"))
+        Dim _session As SFDLSession = OpenForDownload("unrar", ServerSFDL("pass", "paket.rar"))
+        Dim _extract As String = Path.Combine(_work, "extract")
+        SettingsHelper.GetSettings.UnRAREnabled = True
+        SettingsHelper.GetSettings.DeleteAfterUnRAR = True
+        SettingsHelper.GetSettings.UnRARExtractDirectory = _extract
+        RunDownload()
+        Dim _archive As String = frm_main.GetDownloadPath(_session.OLVItemList(0))
+        Dim _done As String = String.Format(Global.SFDL.Loader.My.Resources.StringMessages.UnRARTaskCompleted, "unrar.sfdl")
+        WaitFor(Function() _form.OLV_Task_List.Objects.Cast(Of AppTask).Any(Function(t) t.StatusText = _done))
+        WaitFor(Function() False, 1)
+        Check(File.Exists(Path.Combine(_extract, "inhalt.txt")) AndAlso File.ReadAllText(Path.Combine(_extract, "inhalt.txt")) = "Hallo Welt", "not unpacked")
+        Check(Not File.Exists(_archive), "archive not deleted")
+        Check(_session.OLVItemList(0).Status = OLV_ItemEnums.Status.Unrar, "row: " & _session.OLVItemList(0).Status.ToString)
+    End Sub
+
+    Public Sub TestUnRARTriesEachPassword()
+        Dim _archive As String = Path.Combine(_work, "geheim.rar")
+        WriteRar(_archive, "geheim.txt", Text.Encoding.UTF8.GetBytes("Geheim"), "richtig")
+        Dim _info As New UnRARInfo With {.FileName = _archive, .ExtractDirectory = Path.Combine(_work, "geheim")}
+        SettingsHelper.GetSettings.UnRARPasswordList = New List(Of String) From {"eins", "richtig", "drei"}
+        Check(UnRARHelper.DoUnRAR(_info).Success AndAlso _info.Password = "richtig" AndAlso _info.PasswordFound, "password not found")
+        Check(File.ReadAllText(Path.Combine(_work, "geheim", "geheim.txt")) = "Geheim", "not unpacked")
+        _info = New UnRARInfo With {.FileName = _archive, .ExtractDirectory = Path.Combine(_work, "geheim2")}
+        SettingsHelper.GetSettings.UnRARPasswordList = New List(Of String) From {"eins", "zwei"}
+        Check(Not UnRARHelper.DoUnRAR(_info).Success AndAlso _info.ErrorMessage = Global.SFDL.Loader.My.Resources.StringMessages.UnRARNoPasswordFoundException, "no password fits, yet: " & _info.ErrorMessage)
     End Sub
 
 End Module

@@ -509,10 +509,16 @@ Partial Public Class frm_main
                 Dim _info As New UnRARInfo With {.FileName = _archive, .SFDLSession = _session,
                     .ExtractDirectory = If(String.IsNullOrEmpty(GetSettings.UnRARExtractDirectory), Path.GetDirectoryName(_archive), GetSettings.UnRARExtractDirectory)}
                 SetTask(_task, 0, String.Format(My.Resources.StringMessages.UnRARTaskCrackingPassword, Path.GetFileName(_archive)))
+                Dim _rows = _session.OLVItemList.Where(Function(i) i.Status = OLV_ItemEnums.Status.Fertig AndAlso Path.GetDirectoryName(GetDownloadPath(i)) = Path.GetDirectoryName(_archive)).ToList
+                _rows.ForEach(Sub(i) i.Status = OLV_ItemEnums.Status.Entpacken)
                 Dim _result As DoUnRARResult = UnRARHelper.DoUnRAR(_info)
+                _rows.ForEach(Sub(i) i.Status = If(_result.Success, OLV_ItemEnums.Status.Unrar, OLV_ItemEnums.Status.Fertig))
                 If Not _result.Success Then
                     _errors.Add(Path.GetFileName(_archive) & ": " & _info.ErrorMessage)
-                ElseIf GetSettings.DeleteAfterUnRAR Then
+                    Continue For
+                End If
+                SetTask(_task, 0, If(_info.PasswordFound, String.Format(My.Resources.StringMessages.UnRARTaskPasswordFound, Path.GetFileName(_archive)), My.Resources.StringMessages.UnRARNoPasswordNeeded))
+                If GetSettings.DeleteAfterUnRAR Then
                     SetTask(_task, 0, String.Format(My.Resources.StringMessages.UnRARTaskDeleteArchiveFiles, Path.GetFileName(_archive)))
                     _result.VolumeFileName.ForEach(Sub(f) File.Delete(f))
                 End If
@@ -565,7 +571,7 @@ Partial Public Class frm_main
 
     Private Sub AlleFertigenDownloadsEntfernenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AlleFertigenDownloadsEntfernenToolStripMenuItem.Click
         If CheckDownloadNotRunning() AndAlso MessageBox.Show(My.Resources.StringMessages.RemoveAllCompletedDownloadsPrompt, My.Resources.StringMessages.RemoveAllCompletedDownloadsPrompTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-            RemoveItems(Function(i) i.Status = OLV_ItemEnums.Status.Fertig)
+            RemoveItems(Function(i) i.Status = OLV_ItemEnums.Status.Fertig OrElse i.Status = OLV_ItemEnums.Status.Unrar)
         End If
     End Sub
 
