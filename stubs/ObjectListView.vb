@@ -264,7 +264,7 @@ Namespace BrightIdeasSoftware
         End Sub
 
         Private Sub SetCheck(model As Object, value As CheckState)
-            If _items.ContainsKey(model) Then
+            If _items.ContainsKey(model) AndAlso _items(model).ListView IsNot Nothing Then
                 _items(model).Checked = (value = CheckState.Checked)
             Else
                 PutCheckState(model, value)

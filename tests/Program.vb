@@ -54,7 +54,7 @@ Module Program
         Return _file
     End Function
 
-    ''' <summary>Answers each dialog (InputBox or MessageBox) until disposed: fills its text boxes with _text, clicks _button, adds the dialog's title to _titles.</summary>
+    ''' <summary>Answers each dialog until disposed: fills its text boxes with _text, checks the radio button _text, clicks _button, adds the dialog's title to _titles.</summary>
     Private Function AnswerDialogs(ByVal _text As String, ByVal _button As String, Optional ByVal _titles As List(Of String) = Nothing) As Timer
         Dim _timer As New Timer With {.Interval = 300}
         AddHandler _timer.Tick, Sub()
@@ -63,6 +63,9 @@ Module Program
                                         Dim _controls = AllControls(_dialog).ToList
                                         For Each _box In _controls.OfType(Of TextBox)
                                             _box.Text = _text
+                                        Next
+                                        For Each _radio In _controls.OfType(Of RadioButton).Where(Function(r) r.Text = _text)
+                                            _radio.Checked = True
                                         Next
                                         Dim _click = _controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = _button)
                                         If _click Is Nothing Then Continue For
@@ -345,6 +348,74 @@ Module Program
         _info = New UnRARInfo With {.FileName = _archive, .ExtractDirectory = Path.Combine(_work, "geheim2")}
         SettingsHelper.GetSettings.UnRARPasswordList = New List(Of String) From {"eins", "zwei"}
         Check(Not UnRARHelper.DoUnRAR(_info).Success AndAlso _info.ErrorMessage = Global.SFDL.Loader.My.Resources.StringMessages.UnRARNoPasswordFoundException, "no password fits, yet: " & _info.ErrorMessage)
+    End Sub
+
+    ''' <summary>Opens an SFDL file with the packages A, B and C of two files each, alone in the list.</summary>
+    Private Function OpenThreePackages() As SFDLSession
+        Dim _file As SFDLFile = NewSFDL("127.0.0.1")
+        _file.Packages.Clear()
+        For Each _name In {"A", "B", "C"}
+            Dim _package As New FTPPackage With {.Name = _name}
+            _package.FileList.Add(New FTPFile With {.FileName = _name & "1.bin", .FileFullPath = "/" & _name & "1.bin", .FileSize = 10})
+            _package.FileList.Add(New FTPFile With {.FileName = _name & "2.bin", .FileFullPath = "/" & _name & "2.bin", .FileSize = 10})
+            _file.Packages.Add(_package)
+        Next
+        Return OpenForDownload("packages", _file)
+    End Function
+
+    Private Function PackageOrder(ByVal _session As SFDLSession) As String
+        Return String.Concat(_session.OLVItemList.OrderBy(Function(i) i.GroupSortIndicator).Select(Function(i) i.PackageName).Distinct)
+    End Function
+
+    Public Sub TestRemoveFinishedDownloads()
+        Dim _session As SFDLSession = OpenThreePackages()
+        _session.OLVItemList(0).Status = OLV_ItemEnums.Status.Fertig
+        _session.OLVItemList(1).Status = OLV_ItemEnums.Status.Unrar
+        Using AnswerDialogs("", "Yes")
+            _form.AlleFertigenDownloadsEntfernenToolStripMenuItem.PerformClick()
+        End Using
+        Check(_session.OLVItemList.Count = 4 AndAlso _form.OLV_Download_Items.GetItemCount = 4, "rows left: " & _session.OLVItemList.Count)
+    End Sub
+
+    Public Sub TestRemoveAllRefusedWhileDownloadRuns()
+        ServeFiles("big.bin")
+        Dim _session As SFDLSession = OpenForDownload("running", ServerSFDL("pass", "big.bin"))
+        Dim _titles As New List(Of String)
+        _form.tbl_start_download.PerformClick()
+        Using AnswerDialogs("", "OK", _titles)
+            _form.AlleDownloadsEntfernenToolStripMenuItem.PerformClick()
+        End Using
+        _form.tbl_stop_download.PerformClick()
+        WaitFor(Function() ThreadHandler.RunningDownloads = 0)
+        Check(_titles.Contains(Global.SFDL.Loader.My.Resources.StringMessages.GeneralErrorTitle), "no refusal shown")
+        Check(frm_main.GetSFDLSessionByKey("running.sfdl") IsNot Nothing, "session removed while running")
+    End Sub
+
+    Public Sub TestMarkAndUnmarkPackage()
+        Dim _session As SFDLSession = OpenThreePackages()
+        DirectCast(_form.OLV_Download_Items, ListView).Items.Cast(Of BrightIdeasSoftware.OLVListItem).First(Function(i) i.RowObject Is _session.OLVItemList(2)).Selected = True
+        _form.CMS_AlleDateienImDiesemPaketDemakierenToolStripMenuItem.PerformClick()
+        Check(_session.OLVItemList.Select(Function(i) i.Checked = CheckState.Checked).SequenceEqual({True, True, False, False, True, True}), "package B not unmarked alone")
+        Dim _existing As String = frm_main.GetDownloadPath(_session.OLVItemList(3))
+        Directory.CreateDirectory(Path.GetDirectoryName(_existing))
+        File.WriteAllText(_existing, "da")
+        Dim _titles As New List(Of String)
+        Using AnswerDialogs("", "No", _titles)
+            _form.CMS_AlleDateienImDiesemPaketMakierenToolStripMenuItem.PerformClick()
+        End Using
+        Check(_titles.Contains(Global.SFDL.Loader.My.Resources.StringMessages.MarkAllDownloadPackageItemsExistingFilesQuestionTitle), "not asked")
+        Check(_session.OLVItemList(2).Checked = CheckState.Checked AndAlso _session.OLVItemList(3).Checked = CheckState.Unchecked, "existing file marked")
+    End Sub
+
+    Public Sub TestGroupMoverMovesPackage()
+        Dim _session As SFDLSession = OpenThreePackages()
+        For Each _move In {({"B", "Nach oben"}, "BAC"), ({"B", "Nach unten"}, "ABC"), ({"A", "Ganz nach unten"}, "BCA"), ({"A", "Ganz nach oben"}, "ABC")}
+            Dim _key As Integer = _session.OLVItemList.First(Function(i) i.PackageName = _move.Item1(0)).GroupSortIndicator
+            Using AnswerDialogs(_move.Item1(1), "OK")
+                _form.OLV_Download_Items.OnGroupTaskClicked(_form.OLV_Download_Items.OLVGroups.First(Function(g) CInt(g.Key) = _key))
+            End Using
+            Check(PackageOrder(_session) = _move.Item2, _move.Item1(1) & ": " & PackageOrder(_session))
+        Next
     End Sub
 
 End Module

@@ -603,7 +603,10 @@ Partial Public Class frm_main
     Private Sub CMS_AlleDateienImDiesemPaketMakierenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CMS_AlleDateienImDiesemPaketMakierenToolStripMenuItem.Click, CMS_AlleDateienImDiesemPaketDemakierenToolStripMenuItem.Click
         Dim _selected As OLV_Item = GetSelectedItem()
         If _selected Is Nothing Then Exit Sub
-        SetCheckState(Function(i) i.GroupSortIndicator = _selected.GroupSortIndicator, sender Is CMS_AlleDateienImDiesemPaketMakierenToolStripMenuItem)
+        Dim _mark As Boolean = sender Is CMS_AlleDateienImDiesemPaketMakierenToolStripMenuItem
+        Dim _skip_existing As Boolean = _mark AndAlso OLV_Download_Items.Objects.Cast(Of OLV_Item).Any(Function(i) i.GroupSortIndicator = _selected.GroupSortIndicator AndAlso File.Exists(GetDownloadPath(i))) AndAlso
+            MessageBox.Show(My.Resources.StringMessages.MarkAllDownloadPackageItemsExistingFilesQuestionPrompt, My.Resources.StringMessages.MarkAllDownloadPackageItemsExistingFilesQuestionTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No
+        SetCheckState(Function(i) i.GroupSortIndicator = _selected.GroupSortIndicator AndAlso Not (_skip_existing AndAlso File.Exists(GetDownloadPath(i))), _mark)
     End Sub
 
     Private Sub AllePaketeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AllePaketeToolStripMenuItem.Click
