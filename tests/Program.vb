@@ -54,24 +54,38 @@ Module Program
         Return _file
     End Function
 
-    ''' <summary>Answers each dialog until disposed: fills its text boxes with _text, checks the radio button _text, clicks _button, adds the dialog's title to _titles.</summary>
+    ''' <summary>Answers each dialog until disposed: fills its text boxes with _text, checks the radio button _text, clicks a button of _button (texts split by |), adds the dialog's title and rich texts to _titles.</summary>
     Private Function AnswerDialogs(ByVal _text As String, ByVal _button As String, Optional ByVal _titles As List(Of String) = Nothing) As Timer
         Dim _timer As New Timer With {.Interval = 300}
         AddHandler _timer.Tick, Sub()
                                     For Each _dialog As Form In Application.OpenForms.Cast(Of Form).ToList
                                         If _dialog Is _form Then Continue For
                                         Dim _controls = AllControls(_dialog).ToList
+                                        Dim _click = _controls.OfType(Of Button).FirstOrDefault(Function(b) _button.Split("|"c).Contains(b.Text))
+                                        If _click Is Nothing Then Continue For
                                         For Each _box In _controls.OfType(Of TextBox)
                                             _box.Text = _text
                                         Next
                                         For Each _radio In _controls.OfType(Of RadioButton).Where(Function(r) r.Text = _text)
                                             _radio.Checked = True
                                         Next
-                                        Dim _click = _controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = _button)
-                                        If _click Is Nothing Then Continue For
                                         _titles?.Add(_dialog.Text)
+                                        _titles?.AddRange(_controls.OfType(Of RichTextBox).Select(Function(r) r.Text))
                                         _click.PerformClick()
                                     Next
+                                End Sub
+        _timer.Start()
+        Return _timer
+    End Function
+
+    ''' <summary>Runs _action once on the next dialog shown.</summary>
+    Private Function OnDialog(ByVal _action As Action(Of Form)) As Timer
+        Dim _timer As New Timer With {.Interval = 300}
+        AddHandler _timer.Tick, Sub()
+                                    Dim _dialog = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f IsNot _form AndAlso f.Visible)
+                                    If _dialog Is Nothing Then Exit Sub
+                                    _timer.Stop()
+                                    _action(_dialog)
                                 End Sub
         _timer.Start()
         Return _timer
@@ -416,6 +430,72 @@ Module Program
             End Using
             Check(PackageOrder(_session) = _move.Item2, _move.Item1(1) & ": " & PackageOrder(_session))
         Next
+    End Sub
+
+    Public Sub TestSettingsDialogSavesWithPluginTab()
+        Dim _directory As String = Path.Combine(_work, "neu")
+        Dim _tabs As New List(Of String)
+        Using _edit = OnDialog(Sub(_dialog)
+                           Dim _controls = AllControls(_dialog).ToList
+                           _tabs.AddRange(_controls.OfType(Of TabPage).Select(Function(t) t.Text))
+                           _controls.OfType(Of TextBox).First(Function(t) t.Text = SettingsHelper.GetSettings.DownloadDirectory).Text = _directory
+                           _controls.OfType(Of Button).First(Function(b) b.Text = "Speichern").PerformClick()
+                       End Sub), _answer = AnswerDialogs("", "OK")
+            _form.EinstellungenToolStripMenuItem.PerformClick()
+        End Using
+        Check(_tabs.Contains("Speedreport Einstellungen"), "no plug-in tab: " & String.Join(",", _tabs))
+        SettingsHelper.LoadSettings()
+        Check(SettingsHelper.GetSettings.DownloadDirectory = _directory, "read back: " & SettingsHelper.GetSettings.DownloadDirectory)
+    End Sub
+
+    Public Sub TestResetSettingsWritesDefaults()
+        SettingsHelper.GetSettings.MaxRetry = 42
+        SettingsHelper.SaveSettings(SettingsHelper.GetSettings)
+        Using AnswerDialogs("", "Yes|OK")
+            _form.EinstellungenZurücksetztenToolStripMenuItem.PerformClick()
+        End Using
+        SettingsHelper.LoadSettings()
+        Check(SettingsHelper.GetSettings.MaxRetry = New Settings().MaxRetry, "not reset")
+    End Sub
+
+    Private Function SpeedreportPlugin() As Global.SFDL.PluginInterface.PluginInterface.SFDLLoaderPlugin
+        Return PluginHelper.GetPluginConnectorInstance.Plugins.Single(Function(p) p.GetName = "Speedreport Plugin")
+    End Function
+
+    Public Sub TestPluginLoadedSkippedWhenDisabledAndReplacedWhenNew()
+        Check(SpeedreportPlugin() IsNot Nothing, "plug-in not loaded")
+        Dim _dll As String = Path.Combine(PluginHelper.GetPluginsPath, "SFDLSpeedreportPlugin.dll")
+        Dim _disabled As String = Path.Combine(_work, "plugins_disabled")
+        Directory.CreateDirectory(_disabled)
+        File.Copy(_dll, Path.Combine(_disabled, "SFDLSpeedreportPlugin.dll"))
+        File.Create(Path.Combine(_disabled, "SFDLSpeedreportPlugin.dll.disabled")).Dispose()
+        Dim _connector As New Global.SFDL.Core.PluginConnector
+        _connector.LoadPlugins(_disabled)
+        Check(_connector.Plugins.Count = 0, "disabled plug-in loaded")
+        File.Copy(_dll, _dll & ".new")
+        File.Create(_dll & ".delete").Dispose()
+        GetType(PluginHelper).GetField("_plugin_connector", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, Nothing)
+        Check(PluginHelper.GetPluginConnectorInstance.Plugins.Count = 1, "plug-in not loaded after .new")
+        Check(Not File.Exists(_dll & ".new") AndAlso Not File.Exists(_dll & ".delete") AndAlso File.Exists(_dll), ".new not applied")
+    End Sub
+
+    Public Sub TestSpeedreportSettingsSavedAndReadBack()
+        Dim _tab = AllControls(SpeedreportPlugin().GetSettingsTab).ToList
+        DirectCast(_tab.First(Function(c) c.Name = "chk_show_speedreport"), CheckBox).Checked = True
+        _tab.First(Function(c) c.Name = "txt_speed_var_username").Text = "Tester"
+        SpeedreportPlugin().SaveSettings()
+        _tab.First(Function(c) c.Name = "txt_speed_var_username").Text = ""
+        SpeedreportPlugin().Load()
+        Check(_tab.First(Function(c) c.Name = "txt_speed_var_username").Text = "Tester", "not read back")
+        Check(File.ReadAllText(Path.Combine(Path.GetDirectoryName(SettingsHelper.GetSettingsPath), "settings_speedreportplugin.xml")).Contains("Tester"), "not in settings_speedreportplugin.xml")
+    End Sub
+
+    Public Sub TestSpeedreportShowsFinishedSession()
+        ServeFiles("a.bin")
+        OpenForDownload("report", ServerSFDL("pass", "a.bin"))
+        Dim _texts As List(Of String) = RunDownload()
+        Check(_texts.Contains("Speedreport"), "no report")
+        Check(_texts.Any(Function(t) t.Contains("Dateninfo: Test") AndAlso t.Contains("heruntergeladen")), "report: " & String.Join("|", _texts))
     End Sub
 
 End Module

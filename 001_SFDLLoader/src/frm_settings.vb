@@ -6,6 +6,7 @@ Public Class frm_settings
 
     Private tab_settings As New TabControl With {.Dock = DockStyle.Fill}
     Private txt_download_directory As New TextBox With {.Width = 300}
+    Private WithEvents cmd_choose_download_directory As New Button With {.Text = "Durchsuchen...", .AutoSize = True}
     Private cbo_language As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
     Private num_max_threads As New NumericUpDown With {.Minimum = 1, .Maximum = 20}
     Private num_max_retry As New NumericUpDown With {.Minimum = 0, .Maximum = 100}
@@ -34,7 +35,7 @@ Public Class frm_settings
         chk_delete_after_unrar.Checked = _settings.DeleteAfterUnRAR
         list_unrar_passwords.Items.AddRange(_settings.UnRARPasswordList.ToArray)
 
-        AddPage("Allgemein", {New Label With {.Text = "Downloadverzeichnis", .AutoSize = True}, txt_download_directory,
+        AddPage("Allgemein", {New Label With {.Text = "Downloadverzeichnis", .AutoSize = True}, txt_download_directory, cmd_choose_download_directory,
                               New Label With {.Text = "Sprache", .AutoSize = True}, cbo_language,
                               New Label With {.Text = "Gleichzeitige Downloads", .AutoSize = True}, num_max_threads,
                               New Label With {.Text = "Wiederholungen", .AutoSize = True}, num_max_retry})
@@ -60,6 +61,12 @@ Public Class frm_settings
         Dim _page As New TabPage(_title)
         _page.Controls.Add(_panel)
         tab_settings.TabPages.Add(_page)
+    End Sub
+
+    Private Sub cmd_choose_download_directory_Click(sender As Object, e As EventArgs) Handles cmd_choose_download_directory.Click
+        Using _dialog As New FolderBrowserDialog With {.SelectedPath = txt_download_directory.Text}
+            If _dialog.ShowDialog = DialogResult.OK Then txt_download_directory.Text = _dialog.SelectedPath
+        End Using
     End Sub
 
     Private Sub cmd_add_password_Click(sender As Object, e As EventArgs) Handles cmd_add_password.Click
