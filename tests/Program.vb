@@ -27,11 +27,22 @@ Module Program
                 Console.WriteLine("FAIL " & _test.Name & ": " & ex.InnerException.Message)
             End Try
         Next
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        DisposeDialogs(_form)
         _form.Close()
         If _ftp_server IsNot Nothing Then _ftp_server.Kill()
         Console.WriteLine(String.Format("{0} passed, {1} failed", _passed, _failed))
         Return If(_failed = 0, 0, 1)
     End Function
+
+    ''' <summary>Disposes the dialogs a form owns, innermost first, so none is finalized after its owner.</summary>
+    Private Sub DisposeDialogs(ByVal _owner As Form)
+        For Each _dialog In _owner.OwnedForms
+            DisposeDialogs(_dialog)
+            _dialog.Dispose()
+        Next
+    End Sub
 
     Private Sub Check(ByVal _condition As Boolean, ByVal _message As String)
         If Not _condition Then Throw New Exception(_message)
@@ -496,6 +507,18 @@ Module Program
         Dim _texts As List(Of String) = RunDownload()
         Check(_texts.Contains("Speedreport"), "no report")
         Check(_texts.Any(Function(t) t.Contains("Dateninfo: Test") AndAlso t.Contains("heruntergeladen")), "report: " & String.Join("|", _texts))
+    End Sub
+
+    Public Sub TestInstantVideoListsOnlyVideos()
+        Dim _session As SFDLSession = OpenForDownload("video", NewSFDL("127.0.0.1", "film.mkv", "info.txt"))
+        Dim _listed As New List(Of String)
+        Using OnDialog(Sub(_dialog)
+                           _listed.AddRange(AllControls(_dialog).OfType(Of ListBox).Single.Items.Cast(Of String))
+                           _dialog.Close()
+                       End Sub)
+            _form.cmd_instantvideo.PerformClick()
+        End Using
+        Check(_listed.SequenceEqual({frm_main.GetDownloadPath(_session.OLVItemList(0))}), "listed: " & String.Join(",", _listed))
     End Sub
 
 End Module

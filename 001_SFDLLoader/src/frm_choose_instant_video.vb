@@ -12,6 +12,8 @@ Public Class frm_choose_instant_video
                 list_instantvideo.Items.Add(frm_main.GetDownloadPath(_item))
             Next
         Next
+        Button1.Enabled = list_instantvideo.Items.Count > 0
+        If Not Button1.Enabled Then GroupBox1.Text = "Keine Videodateien gefunden"
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
