@@ -27,22 +27,16 @@ Module Program
                 Console.WriteLine("FAIL " & _test.Name & ": " & ex.InnerException.Message)
             End Try
         Next
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
-        DisposeDialogs(_form)
         _form.Close()
         If _ftp_server IsNot Nothing Then _ftp_server.Kill()
         Console.WriteLine(String.Format("{0} passed, {1} failed", _passed, _failed))
-        Return If(_failed = 0, 0, 1)
+        Console.Out.Flush()
+        _exit(If(_failed = 0, 0, 1))
+        Return 1
     End Function
 
-    ''' <summary>Disposes the dialogs a form owns, innermost first, so none is finalized after its owner.</summary>
-    Private Sub DisposeDialogs(ByVal _owner As Form)
-        For Each _dialog In _owner.OwnedForms
-            DisposeDialogs(_dialog)
-            _dialog.Dispose()
-        Next
-    End Sub
+    ''' <summary>Ends the process without finalizers: at shutdown Mono finalizes closed dialogs after their owners and crashes.</summary>
+    Private Declare Sub _exit Lib "libc" (ByVal _code As Integer)
 
     Private Sub Check(ByVal _condition As Boolean, ByVal _message As String)
         If Not _condition Then Throw New Exception(_message)
