@@ -186,13 +186,9 @@ Module Program
     ''' <summary>Clicks Start and waits until the download ends, or clicks Stop after _stop_after seconds; answers dialogs with OK and returns their titles.</summary>
     Private Function RunDownload(Optional ByVal _stop_after As Double = 60) As List(Of String)
         Dim _titles As New List(Of String)
-        Dim _until As Date = DateTime.Now.AddSeconds(_stop_after)
         Using AnswerDialogs("", "OK", _titles)
             _form.tbl_start_download.PerformClick()
-            While frm_main.GetDownloadRunning() AndAlso DateTime.Now < _until
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            End While
+            WaitFor(Function() Not frm_main.GetDownloadRunning(), _stop_after)
             If frm_main.GetDownloadRunning() Then _form.tbl_stop_download.PerformClick()
         End Using
         Return _titles
@@ -332,9 +328,7 @@ Module Program
         ServeFiles("big.bin")
         Dim _session As SFDLSession = OpenForDownload("stop", ServerSFDL("pass", "big.bin"))
         RunDownload(0)
-        While ThreadHandler.RunningDownloads > 0
-            Application.DoEvents()
-        End While
+        WaitFor(Function() ThreadHandler.RunningDownloads = 0)
         Check(Not frm_main.GetDownloadRunning(), "still running")
         Check(Not File.Exists(frm_main.GetDownloadPath(_session.OLVItemList(0))) OrElse New FileInfo(frm_main.GetDownloadPath(_session.OLVItemList(0))).Length < 50000000, "not stopped")
         Check(_session.OLVItemList(0).StatusText = Global.SFDL.Loader.My.Resources.StringMessages.OLVItemStatusStopped, "status: " & _session.OLVItemList(0).StatusText)
