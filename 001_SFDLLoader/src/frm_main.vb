@@ -657,7 +657,9 @@ Partial Public Class frm_main
     End Sub
 
     Private Sub EinstellungenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EinstellungenToolStripMenuItem.Click
-        Call New frm_settings().ShowDialog()
+        Using _settings As New frm_settings
+            _settings.ShowDialog()
+        End Using
     End Sub
 
     Private Sub EinstellungenZurücksetztenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EinstellungenZurücksetztenToolStripMenuItem.Click

@@ -48,6 +48,7 @@ Public Class frm_settings
             _tab.Dock = DockStyle.Fill
             _page.Controls.Add(_tab)
             tab_settings.TabPages.Add(_page)
+            AddHandler Me.FormClosed, Sub() _page.Controls.Remove(_tab) ' the plug-in keeps its tab for the next dialog; it is not disposed with this one
         Next
         Me.Controls.Add(tab_settings)
         Dim _buttons As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .FlowDirection = FlowDirection.RightToLeft, .AutoSize = True}
