@@ -59,15 +59,15 @@ Module Program
         Return _file
     End Function
 
-    ''' <summary>Answers each dialog until disposed: fills its text boxes with _text, checks the radio button _text, clicks a button of _button (texts split by |), adds the dialog's title and rich texts to _titles.</summary>
+    ''' <summary>Answers each dialog once, until disposed: fills its text boxes with _text, checks the radio button _text, clicks a button of _button (texts split by |), adds the dialog's title and rich texts to _titles.</summary>
     Private Function AnswerDialogs(ByVal _text As String, ByVal _button As String, Optional ByVal _titles As List(Of String) = Nothing) As Timer
-        Dim _timer As New Timer With {.Interval = 300}
+        Dim _timer As New Timer With {.Interval = 300}, _answered As New HashSet(Of Form)
         AddHandler _timer.Tick, Sub()
                                     For Each _dialog As Form In Application.OpenForms.Cast(Of Form).ToList
                                         If _dialog Is _form Then Continue For
                                         Dim _controls = AllControls(_dialog).ToList
                                         Dim _click = _controls.OfType(Of Button).FirstOrDefault(Function(b) _button.Split("|"c).Contains(b.Text))
-                                        If _click Is Nothing Then Continue For
+                                        If _click Is Nothing OrElse Not _click.CanSelect OrElse Not _answered.Add(_dialog) Then Continue For
                                         For Each _box In _controls.OfType(Of TextBox)
                                             _box.Text = _text
                                         Next
@@ -495,6 +495,26 @@ Module Program
         Dim _texts As List(Of String) = RunDownload()
         Check(_texts.Contains("Speedreport"), "no report")
         Check(_texts.Any(Function(t) t.Contains("Dateninfo: Test") AndAlso t.Contains("heruntergeladen")), "report: " & String.Join("|", _texts))
+    End Sub
+
+    Public Sub TestSessionsFinishingTogetherReportedOnce()
+        ServeFiles("a.bin", "b.bin")
+        Dim _first As SFDLFile = ServerSFDL("pass", "a.bin"), _second As SFDLFile = ServerSFDL("pass", "b.bin")
+        _first.Description = "Erste"
+        _second.Description = "Zweite"
+        OpenForDownload("first", _first)
+        _form.OpenSFDLHelper({WriteSFDL("second.sfdl", _second)}, False, True)
+        Dim _texts As New List(Of String)
+        Using AnswerDialogs("", "OK", _texts)
+            _form.tbl_start_download.PerformClick()
+            Do ' both end before the window handles either
+                Threading.Thread.Sleep(500)
+            Loop While ThreadHandler.RunningDownloads > 0
+            Threading.Thread.Sleep(500)
+            WaitFor(Function() Not frm_main.GetDownloadRunning())
+        End Using
+        Dim _reports As List(Of String) = _texts.Where(Function(t) t.Contains("Dateninfo")).ToList
+        Check(_reports.Count = 2 AndAlso _reports.Any(Function(t) t.Contains("Dateninfo: Erste")) AndAlso _reports.Any(Function(t) t.Contains("Dateninfo: Zweite")), "reports: " & String.Join("|", _reports))
     End Sub
 
     Public Sub TestInstantVideoListsOnlyVideos()

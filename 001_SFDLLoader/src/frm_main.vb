@@ -436,6 +436,7 @@ Partial Public Class frm_main
         Dim _result As CheckIfSessionCompleteResult = CheckIfSessionComplete()
         For Each _id In _result.CompleteSessionIDs
             Dim _session As SFDLSession = GetSFDLSessionByKey(_id)
+            If _session.SessionState <> SFDLSessionEnums.SFDLSessionState.None Then Continue For ' already finished by a call run while a plug-in's dialog was open
             _session.TimeDownloadStopped = DateTime.Now
             _session.SessionState = SFDLSessionEnums.SFDLSessionState.DownloadComplete
             Dim _has_downloaded_files As Boolean = _session.OLVItemList.Any(Function(i) i.Checked = CheckState.Checked AndAlso i.Status = OLV_ItemEnums.Status.Fertig)
