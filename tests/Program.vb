@@ -418,6 +418,17 @@ Module Program
         End Using
         Check(_titles.Contains(Global.SFDL.Loader.My.Resources.StringMessages.MarkAllDownloadPackageItemsExistingFilesQuestionTitle), "not asked")
         Check(_session.OLVItemList(2).Checked = CheckState.Checked AndAlso _session.OLVItemList(3).Checked = CheckState.Unchecked, "existing file marked")
+        Using _host As New Form, _page As New Ctr_TabPage
+            _host.Controls.Add(_page)
+            _host.Show()
+            _page.OLV_Package.SetObjects(_session.OLVItemList)
+            DirectCast(_page.OLV_Package, ListView).Items(4).Selected = True
+            For Each _expected In {False, True}
+                _page.ContextMenuMain.Show(_page, Drawing.Point.Empty)
+                _page.ContextMenuMain.Items(0).PerformClick()
+                Check(_session.OLVItemList.Select(Function(i) i.Checked = CheckState.Checked).SequenceEqual({True, True, True, False, _expected, _expected}), "stop mark: rows 5 and 6 not " & If(_expected, "checked", "unchecked"))
+            Next
+        End Using
     End Sub
 
     Public Sub TestGroupMoverMovesPackage()

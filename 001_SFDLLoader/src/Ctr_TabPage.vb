@@ -382,7 +382,7 @@ Public Class Ctr_TabPage
                 selectedItem.StopMarkSet = True
                 Dim curIndex = OLV_Package.IndexOf(selectedItem)
 
-                For i = curIndex To OLV_Package.GetItemCount
+                For i = curIndex To OLV_Package.GetItemCount - 1
                     OLV_Package.UncheckObject(OLV_Package.Objects(i))
                 Next
 
@@ -390,7 +390,7 @@ Public Class Ctr_TabPage
                 selectedItem.StopMarkSet = False
                 Dim curIndex = OLV_Package.IndexOf(selectedItem)
 
-                For i = curIndex To OLV_Package.GetItemCount
+                For i = curIndex To OLV_Package.GetItemCount - 1
                     OLV_Package.CheckObject(OLV_Package.Objects(i))
                 Next
 
