@@ -487,6 +487,16 @@ Module Program
         GetType(PluginHelper).GetField("_plugin_connector", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, Nothing)
         Check(PluginHelper.GetPluginConnectorInstance.Plugins.Count = 1, "plug-in not loaded after .new")
         Check(Not File.Exists(_dll & ".new") AndAlso Not File.Exists(_dll & ".delete") AndAlso File.Exists(_dll), ".new not applied")
+        Using OnDialog(Sub(_manager)
+                           DirectCast(_manager, frm_pluginmanager).OFD_AddPlugin.FileName = Path.Combine(_disabled, "SFDLSpeedreportPlugin.dll")
+                           Using AnswerDialogs("", "No|OK|Open")
+                               DirectCast(_manager, frm_pluginmanager).cmd_add_plugin.PerformClick()
+                           End Using
+                           _manager.Close()
+                       End Sub)
+            _form.PluginManagerToolStripMenuItem.PerformClick()
+        End Using
+        Check(Not File.Exists(_dll & ".new"), "plug-in staged though its replacement was declined")
     End Sub
 
     Public Sub TestSpeedreportSettingsSavedAndReadBack()

@@ -74,11 +74,13 @@ Public Class frm_pluginmanager
                             ' The ".delete" marker is written only when the user confirms
                             ' replacing the existing library.
                             IO.File.Create(plugin_existing_path & ".delete").Dispose()
+                        Else
+                            Continue For
                         End If
                     End If
                     ' File.Copy does not overwrite, so a leftover ".new" file throws. The
                     ' remaining selected files are then skipped, but files already copied stay.
-                    ' The copy runs whether or not the overwrite prompt was answered Yes.
+                    ' A file the user declined to replace is not copied.
                     IO.File.Copy(path, plugin_existing_path & ".new")
                 Next
                 GetPlugins()
