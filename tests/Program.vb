@@ -500,6 +500,11 @@ Module Program
     End Sub
 
     Public Sub TestSpeedreportSettingsSavedAndReadBack()
+        Dim _file As String = Path.Combine(Path.GetDirectoryName(SettingsHelper.GetSettingsPath), "settings_speedreportplugin.xml")
+        File.Delete(_file)
+        SpeedreportPlugin().Load()
+        SpeedreportPlugin().SaveSettings()
+        Check(File.ReadAllText(_file).Contains("Dateninfo: %%SFDL_DESC%%") AndAlso File.ReadAllText(_file).Contains("<ShowSpeedreportAfterDownload>true<"), "defaults not saved: " & File.ReadAllText(_file))
         Dim _tab = AllControls(SpeedreportPlugin().GetSettingsTab).ToList
         DirectCast(_tab.First(Function(c) c.Name = "chk_show_speedreport"), CheckBox).Checked = True
         _tab.First(Function(c) c.Name = "txt_speed_var_username").Text = "Tester"
@@ -507,7 +512,7 @@ Module Program
         _tab.First(Function(c) c.Name = "txt_speed_var_username").Text = ""
         SpeedreportPlugin().Load()
         Check(_tab.First(Function(c) c.Name = "txt_speed_var_username").Text = "Tester", "not read back")
-        Check(File.ReadAllText(Path.Combine(Path.GetDirectoryName(SettingsHelper.GetSettingsPath), "settings_speedreportplugin.xml")).Contains("Tester"), "not in settings_speedreportplugin.xml")
+        Check(File.ReadAllText(_file).Contains("Tester"), "not in settings_speedreportplugin.xml")
     End Sub
 
     Public Sub TestSpeedreportShowsFinishedSession()

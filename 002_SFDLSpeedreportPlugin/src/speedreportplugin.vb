@@ -130,9 +130,11 @@ Public Class SpeedreportPlugin
 
         Else ' Settingsfile doesn't exist
 
-            ' Without a file only the in-memory template gets the default; the tab's controls are
-            ' not touched here, and SaveSettings later copies whatever they hold into _settings.
+            ' Without a file the tab shows the defaults too, since SaveSettings copies whatever
+            ' its controls hold into _settings.
             _settings.SpeedreportTemplate = GetDefaultSpeedreport
+            _settings_tab.rtb_speedreport.Text = GetDefaultSpeedreport
+            _settings_tab.chk_show_speedreport.Checked = _settings.ShowSpeedreportAfterDownload
 
         End If
 
