@@ -28,9 +28,8 @@ Public Class frm_speedreport
     End Function
 
     ''' <summary>
-    ''' Average rate in KB per second over the whole seconds DateDiff counts between start and stop:
-    ''' 10485760 bytes in 80 seconds give 10240 KB / 80 = 128 KB/s. When DateDiff returns 0, the
-    ''' Double division yields Infinity, or NaN if the size is also 0.
+    ''' Average rate in KB per second over the time between start and stop, fractions of a second
+    ''' included: 10485760 bytes in 80 seconds give 10240 KB / 80 = 128 KB/s.
     ''' </summary>
     Private Function CalculateSpeed(_starttime As DateTime, _stoptime As DateTime, _item_list As List(Of LoaderExtensions.OLV_Item)) As Double
         Dim _speed As Double
@@ -42,7 +41,7 @@ Public Class frm_speedreport
         Next
 
         _object_size = (_object_size / 1024)
-        _seconds = DateDiff(DateInterval.Second, _starttime, _stoptime)
+        _seconds = (_stoptime - _starttime).TotalSeconds
         _speed = _object_size / _seconds
         Return _speed
     End Function

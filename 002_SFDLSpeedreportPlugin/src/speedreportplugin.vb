@@ -177,6 +177,7 @@ Public Class SpeedreportPlugin
         If _settings.ShowSpeedreportAfterDownload And _has_downloaded_files Then
             _frm_speedreport.ShowDialog()
         End If
+        _frm_speedreport.Dispose()
 
     End Sub
 
@@ -195,6 +196,7 @@ Public Class SpeedreportPlugin
         If _settings.ShowSpeedreportAfterDownload And _has_downloaded_files Then
             _frm_speedreport.ShowDialog()
         End If
+        _frm_speedreport.Dispose()
     End Sub
 
     ''' <summary>

@@ -35,10 +35,11 @@ Public Class tab_speedreport_setting
     Private Sub InsertTextAtCursor(_text As String)
         ' The token goes in at SelectionStart, so selected text is kept and the token lands before
         ' it. Assigning Text replaces the whole content instead of editing in place.
+        Dim _caret As Integer = rtb_speedreport.SelectionStart + _text.Length
         rtb_speedreport.Text = rtb_speedreport.Text.Insert(rtb_speedreport.SelectionStart, _text)
-        ' The caret moves to the end of all the text, not just past the token. For example, "ab"
-        ' with the caret at 1 plus "%%TIME%%" gives "a%%TIME%%b" with the caret at 10, not 9.
-        rtb_speedreport.SelectionStart = rtb_speedreport.Text.Length
+        ' The caret moves just past the token: "ab" with the caret at 1 plus "%%TIME%%" gives
+        ' "a%%TIME%%b" with the caret at 9.
+        rtb_speedreport.SelectionStart = _caret
         rtb_speedreport.ScrollToCaret()
     End Sub
 
