@@ -33,14 +33,14 @@ Partial Class Ctr_TabPage
         Me.olvc_progress = New BrightIdeasSoftware.OLVColumn()
         Me.BarRenderer = New BrightIdeasSoftware.BarRenderer()
         Me.olvc_status = New BrightIdeasSoftware.OLVColumn()
-        Me.olcv_speed = New BrightIdeasSoftware.OLVColumn()
+        Me.olvc_speed = New BrightIdeasSoftware.OLVColumn()
         Me.olvc_package = New BrightIdeasSoftware.OLVColumn()
         CType(Me.OLV_Package, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'ContextMenuMain
         '
-        Me.ContextMenuMain.Name = "ContextMenuStrip1"
+        Me.ContextMenuMain.Name = "ContextMenuMain"
         Me.ContextMenuMain.Size = New System.Drawing.Size(61, 4)
         '
         'ImageListOLV
@@ -68,11 +68,11 @@ Partial Class Ctr_TabPage
         Me.OLV_Package.AllColumns.Add(Me.olvc_filesize)
         Me.OLV_Package.AllColumns.Add(Me.olvc_progress)
         Me.OLV_Package.AllColumns.Add(Me.olvc_status)
-        Me.OLV_Package.AllColumns.Add(Me.olcv_speed)
+        Me.OLV_Package.AllColumns.Add(Me.olvc_speed)
         Me.OLV_Package.AllColumns.Add(Me.olvc_package)
         Me.OLV_Package.CheckBoxes = True
         Me.OLV_Package.CheckedAspectName = ""
-        Me.OLV_Package.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.olvc_filename, Me.olvc_filesize, Me.olvc_progress, Me.olvc_status, Me.olcv_speed, Me.olvc_package})
+        Me.OLV_Package.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.olvc_filename, Me.olvc_filesize, Me.olvc_progress, Me.olvc_status, Me.olvc_speed, Me.olvc_package})
         Me.OLV_Package.ContextMenuStrip = Me.ContextMenuMain
         Me.OLV_Package.Cursor = System.Windows.Forms.Cursors.Default
         Me.OLV_Package.Dock = System.Windows.Forms.DockStyle.Fill
@@ -147,19 +147,19 @@ Partial Class Ctr_TabPage
         Me.olvc_status.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.olvc_status.Width = 73
         '
-        'olcv_speed
+        'olvc_speed
         '
-        Me.olcv_speed.AspectName = "DownloadSpeed"
-        Me.olcv_speed.CellPadding = Nothing
-        Me.olcv_speed.FillsFreeSpace = True
-        Me.olcv_speed.Groupable = False
-        Me.olcv_speed.HeaderImageKey = "dashboard.png"
-        Me.olcv_speed.HeaderTextAlign = System.Windows.Forms.HorizontalAlignment.Center
-        Me.olcv_speed.IsEditable = False
-        Me.olcv_speed.Searchable = False
-        Me.olcv_speed.Sortable = False
-        Me.olcv_speed.Text = "Geschwindigkeit"
-        Me.olcv_speed.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.olvc_speed.AspectName = "DownloadSpeed"
+        Me.olvc_speed.CellPadding = Nothing
+        Me.olvc_speed.FillsFreeSpace = True
+        Me.olvc_speed.Groupable = False
+        Me.olvc_speed.HeaderImageKey = "dashboard.png"
+        Me.olvc_speed.HeaderTextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.olvc_speed.IsEditable = False
+        Me.olvc_speed.Searchable = False
+        Me.olvc_speed.Sortable = False
+        Me.olvc_speed.Text = "Geschwindigkeit"
+        Me.olvc_speed.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'olvc_package
         '
@@ -186,7 +186,7 @@ Partial Class Ctr_TabPage
     Friend WithEvents olvc_filename As BrightIdeasSoftware.OLVColumn
     Friend WithEvents olvc_filesize As BrightIdeasSoftware.OLVColumn
     Friend WithEvents olvc_status As BrightIdeasSoftware.OLVColumn
-    Friend WithEvents olcv_speed As BrightIdeasSoftware.OLVColumn
+    Friend WithEvents olvc_speed As BrightIdeasSoftware.OLVColumn
     Friend WithEvents olvc_package As BrightIdeasSoftware.OLVColumn
     Friend WithEvents ContextMenuMain As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents BarRenderer As BrightIdeasSoftware.BarRenderer

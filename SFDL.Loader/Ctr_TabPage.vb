@@ -7,7 +7,7 @@ Public Class Ctr_TabPage
 
         Dim FileItem As OLV_Item
 
-        CheckStateEventGetter = New CheckState()
+        CheckStateEventGetter = CheckState.Unchecked
 
         Try
 
@@ -27,12 +27,12 @@ Public Class Ctr_TabPage
 
     Friend Function CheckStateEventPutter(ByVal row As Object, ByVal newValue As CheckState) As CheckState
 
-        Dim FileItem As OLV_Item = New OLV_Item()
-        Dim cur_Session As New SFDLSession()
+        Dim FileItem As OLV_Item
+        Dim cur_Session As SFDLSession
 
         ' Any exception below is swallowed, so the row shows whatever this holds at that point:
         ' Unchecked if it failed before a branch set it.
-        CheckStateEventPutter = New CheckState()
+        CheckStateEventPutter = CheckState.Unchecked
 
         ' The whole toggle runs under the session-list lock so session state and the size/speed
         ' collection are read and changed as one step.
@@ -196,8 +196,8 @@ Public Class Ctr_TabPage
 
     Friend Function ImageUpdateEventImageGetter(ByVal _row_object As Object) As Object
 
-        Dim ItemRow As OLV_Item = New OLV_Item
-        Dim obj As Object = New Object()
+        Dim ItemRow As OLV_Item
+        Dim image_index As Object = Nothing
 
         Try
 
@@ -213,34 +213,34 @@ Public Class Ctr_TabPage
             Select Case ItemRow.Status
 
                 Case OLV_ItemEnums.Status.Entpacken
-                    obj = 6
+                    image_index = 6
 
                 Case OLV_ItemEnums.Status.Fehlerhaft
-                    obj = 10
+                    image_index = 10
 
                 Case OLV_ItemEnums.Status.Fertig
-                    obj = 11
+                    image_index = 11
 
                 Case OLV_ItemEnums.Status.Laden
-                    obj = 0
+                    image_index = 0
 
                 Case OLV_ItemEnums.Status.Lock
-                    obj = 5
+                    image_index = 5
 
                 Case OLV_ItemEnums.Status.Wartend
-                    obj = 7
+                    image_index = 7
 
                 Case OLV_ItemEnums.Status.Prüfen
-                    obj = 8
+                    image_index = 8
 
                 Case OLV_ItemEnums.Status.Verifiziert
-                    obj = 9
+                    image_index = 9
 
                 Case OLV_ItemEnums.Status.Unrar
-                    obj = 12
+                    image_index = 12
 
                 Case Else
-                    obj = Nothing
+                    image_index = Nothing
 
             End Select
 
@@ -248,7 +248,7 @@ Public Class Ctr_TabPage
 
         End Try
 
-        Return obj
+        Return image_index
 
     End Function
 
@@ -297,7 +297,7 @@ Public Class Ctr_TabPage
             ' Groups are matched to the package name without regard to case.
             If tmp_group.Key.ToString.ToLower.Equals(currentSelectedItem.PackageName.ToLower) Then
                 For Each cur_group_item In tmp_group.Items
-                    CType(cur_group_item, OLVListItem).Checked = True
+                    cur_group_item.Checked = True
                 Next
             End If
         Next
@@ -330,7 +330,7 @@ Public Class Ctr_TabPage
 
             If tmp_group.Key.ToString.ToLower.Equals(currentSelectedItem.PackageName.ToLower) Then
                 For Each cur_group_item In tmp_group.Items
-                    CType(cur_group_item, OLVListItem).Checked = False
+                    cur_group_item.Checked = False
                 Next
             End If
         Next
@@ -373,8 +373,7 @@ Public Class Ctr_TabPage
 
         If OLV_Package.SelectedObjects.Count <> 0 Then
 
-            Dim selectedItem As OLV_Item = New OLV_Item()
-            selectedItem = CType(OLV_Package.SelectedObject, OLV_Item)
+            Dim selectedItem As OLV_Item = CType(OLV_Package.SelectedObject, OLV_Item)
 
             ' Setting the mark unchecks this row and every row after it in list order. Clearing it
             ' checks them again.
@@ -401,9 +400,7 @@ Public Class Ctr_TabPage
     End Sub
 
     Private Sub OLV_Package_FormatRow(ByVal sender As Object, ByVal e As BrightIdeasSoftware.FormatRowEventArgs) Handles OLV_Package.FormatRow
-        Dim ItemRow As OLV_Item = New OLV_Item
-
-        ItemRow = CType(e.Model, OLV_Item)
+        Dim ItemRow As OLV_Item = CType(e.Model, OLV_Item)
 
         If Not IsNothing(ItemRow) Then
             If ItemRow.StopMarkSet Then
