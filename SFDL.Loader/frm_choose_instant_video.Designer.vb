@@ -24,7 +24,7 @@ Partial Class frm_choose_instant_video
     Private Sub InitializeComponent()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.list_instantvideo = New System.Windows.Forms.ListBox
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.cmd_start_instantvideo = New System.Windows.Forms.Button
         Me.SuspendLayout()
         '
         'GroupBox1
@@ -44,21 +44,21 @@ Partial Class frm_choose_instant_video
         Me.list_instantvideo.Size = New System.Drawing.Size(406, 173)
         Me.list_instantvideo.TabIndex = 1
         '
-        'Button1
+        'cmd_start_instantvideo
         '
-        Me.Button1.Location = New System.Drawing.Point(293, 260)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(125, 23)
-        Me.Button1.TabIndex = 2
-        Me.Button1.Text = "Instant Video starten"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.cmd_start_instantvideo.Location = New System.Drawing.Point(293, 260)
+        Me.cmd_start_instantvideo.Name = "cmd_start_instantvideo"
+        Me.cmd_start_instantvideo.Size = New System.Drawing.Size(125, 23)
+        Me.cmd_start_instantvideo.TabIndex = 2
+        Me.cmd_start_instantvideo.Text = "Instant Video starten"
+        Me.cmd_start_instantvideo.UseVisualStyleBackColor = True
         '
         'frm_choose_instant_video
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(430, 295)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.cmd_start_instantvideo)
         Me.Controls.Add(Me.list_instantvideo)
         Me.Controls.Add(Me.GroupBox1)
         Me.Name = "frm_choose_instant_video"
@@ -68,5 +68,5 @@ Partial Class frm_choose_instant_video
     End Sub
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents list_instantvideo As System.Windows.Forms.ListBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents cmd_start_instantvideo As System.Windows.Forms.Button
 End Class

@@ -12,11 +12,11 @@ Public Class frm_choose_instant_video
                 list_instantvideo.Items.Add(frm_main.GetDownloadPath(_item))
             Next
         Next
-        Button1.Enabled = list_instantvideo.Items.Count > 0
-        If Not Button1.Enabled Then GroupBox1.Text = "Keine Videodateien gefunden"
+        cmd_start_instantvideo.Enabled = list_instantvideo.Items.Count > 0
+        If Not cmd_start_instantvideo.Enabled Then GroupBox1.Text = "Keine Videodateien gefunden"
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub cmd_start_instantvideo_Click(sender As Object, e As EventArgs) Handles cmd_start_instantvideo.Click
         If list_instantvideo.SelectedItem Is Nothing Then Exit Sub
         Try
             Process.Start(list_instantvideo.SelectedItem.ToString)

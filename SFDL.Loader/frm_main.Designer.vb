@@ -21,10 +21,10 @@ Partial Class frm_main
         Me.AllesMakierenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AllesDeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
-        Me.AllePaketeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.AllePaketeToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AllePaketeEinklappenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AllePaketeAusklappenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExtrasToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.NachDemDownloadToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SFDLLoaderSchließenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PCHerunterfahrenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PluginManagerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -114,7 +114,7 @@ Partial Class frm_main
         '
         'BearbeitenToolStripMenuItem
         '
-        Me.BearbeitenToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AlleFertigenDownloadsEntfernenToolStripMenuItem, Me.AlleDownloadsEntfernenToolStripMenuItem, Me.SFDLDateiSchließenToolStripMenuItem_overview, Me.ToolStripSeparator1, Me.AllesMakierenToolStripMenuItem, Me.AllesDeToolStripMenuItem, Me.ToolStripSeparator2, Me.AllePaketeToolStripMenuItem, Me.AllePaketeToolStripMenuItem1})
+        Me.BearbeitenToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AlleFertigenDownloadsEntfernenToolStripMenuItem, Me.AlleDownloadsEntfernenToolStripMenuItem, Me.SFDLDateiSchließenToolStripMenuItem_overview, Me.ToolStripSeparator1, Me.AllesMakierenToolStripMenuItem, Me.AllesDeToolStripMenuItem, Me.ToolStripSeparator2, Me.AllePaketeEinklappenToolStripMenuItem, Me.AllePaketeAusklappenToolStripMenuItem})
         Me.BearbeitenToolStripMenuItem.Name = "BearbeitenToolStripMenuItem"
         resources.ApplyResources(Me.BearbeitenToolStripMenuItem, "BearbeitenToolStripMenuItem")
         '
@@ -154,27 +154,27 @@ Partial Class frm_main
         Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
         resources.ApplyResources(Me.ToolStripSeparator2, "ToolStripSeparator2")
         '
-        'AllePaketeToolStripMenuItem
+        'AllePaketeEinklappenToolStripMenuItem
         '
-        resources.ApplyResources(Me.AllePaketeToolStripMenuItem, "AllePaketeToolStripMenuItem")
-        Me.AllePaketeToolStripMenuItem.Name = "AllePaketeToolStripMenuItem"
+        resources.ApplyResources(Me.AllePaketeEinklappenToolStripMenuItem, "AllePaketeEinklappenToolStripMenuItem")
+        Me.AllePaketeEinklappenToolStripMenuItem.Name = "AllePaketeEinklappenToolStripMenuItem"
         '
-        'AllePaketeToolStripMenuItem1
+        'AllePaketeAusklappenToolStripMenuItem
         '
-        resources.ApplyResources(Me.AllePaketeToolStripMenuItem1, "AllePaketeToolStripMenuItem1")
-        Me.AllePaketeToolStripMenuItem1.Name = "AllePaketeToolStripMenuItem1"
+        resources.ApplyResources(Me.AllePaketeAusklappenToolStripMenuItem, "AllePaketeAusklappenToolStripMenuItem")
+        Me.AllePaketeAusklappenToolStripMenuItem.Name = "AllePaketeAusklappenToolStripMenuItem"
         '
         'ExtrasToolStripMenuItem
         '
-        Me.ExtrasToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem1, Me.PluginManagerToolStripMenuItem, Me.ToolStripSeparator3})
+        Me.ExtrasToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NachDemDownloadToolStripMenuItem, Me.PluginManagerToolStripMenuItem, Me.ToolStripSeparator3})
         Me.ExtrasToolStripMenuItem.Name = "ExtrasToolStripMenuItem"
         resources.ApplyResources(Me.ExtrasToolStripMenuItem, "ExtrasToolStripMenuItem")
         '
-        'ToolStripMenuItem1
+        'NachDemDownloadToolStripMenuItem
         '
-        Me.ToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SFDLLoaderSchließenToolStripMenuItem, Me.PCHerunterfahrenToolStripMenuItem})
-        resources.ApplyResources(Me.ToolStripMenuItem1, "ToolStripMenuItem1")
-        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
+        Me.NachDemDownloadToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SFDLLoaderSchließenToolStripMenuItem, Me.PCHerunterfahrenToolStripMenuItem})
+        resources.ApplyResources(Me.NachDemDownloadToolStripMenuItem, "NachDemDownloadToolStripMenuItem")
+        Me.NachDemDownloadToolStripMenuItem.Name = "NachDemDownloadToolStripMenuItem"
         '
         'SFDLLoaderSchließenToolStripMenuItem
         '
@@ -291,7 +291,7 @@ Partial Class frm_main
         'CMS_OLV_Download
         '
         Me.CMS_OLV_Download.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CMS_SFDLDateiSchließenToolStripMenuItem, Me.ToolStripSeparator4, Me.CMS_AlleDateienImDiesemPaketMakierenToolStripMenuItem, Me.CMS_AlleDateienImDiesemPaketDemakierenToolStripMenuItem, Me.CMS_BeinhaltendenOrdnerÖfnnenToolStripMenuItem})
-        Me.CMS_OLV_Download.Name = "ContextMenuStrip1"
+        Me.CMS_OLV_Download.Name = "CMS_OLV_Download"
         resources.ApplyResources(Me.CMS_OLV_Download, "CMS_OLV_Download")
         '
         'CMS_SFDLDateiSchließenToolStripMenuItem

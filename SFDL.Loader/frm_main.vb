@@ -68,13 +68,13 @@ Partial Public Class frm_main
     Friend WithEvents OLV_Groups_Image_List As System.Windows.Forms.ImageList
     Friend WithEvents CMS_OLV_Download As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents AllePaketeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents AllePaketeToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AllePaketeEinklappenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AllePaketeAusklappenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CMS_SFDLDateiSchließenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents CMS_AlleDateienImDiesemPaketMakierenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CMS_AlleDateienImDiesemPaketDemakierenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NachDemDownloadToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SFDLLoaderSchließenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PCHerunterfahrenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tss_serverinfo As System.Windows.Forms.ToolStripDropDownButton
@@ -610,11 +610,11 @@ Partial Public Class frm_main
         SetCheckState(Function(i) i.GroupSortIndicator = _selected.GroupSortIndicator AndAlso Not (_skip_existing AndAlso File.Exists(GetDownloadPath(i))), _mark)
     End Sub
 
-    Private Sub AllePaketeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AllePaketeToolStripMenuItem.Click
+    Private Sub AllePaketeEinklappenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AllePaketeEinklappenToolStripMenuItem.Click
         OLV_Download_Items.CollapseAll()
     End Sub
 
-    Private Sub AllePaketeToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles AllePaketeToolStripMenuItem1.Click
+    Private Sub AllePaketeAusklappenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AllePaketeAusklappenToolStripMenuItem.Click
         OLV_Download_Items.ExpandAll()
     End Sub
 
