@@ -85,7 +85,7 @@ Namespace My
 
                         _logger.WriteLog("Form Main - Load", "Konnte Startparameter nicht verarbeiten! - " & ex.Message, LogType.WARNING)
 
-                        MessageBox.Show("Fehler" & Chr(13) & Chr(10) & _
+                        MessageBox.Show("Fehler" & vbCrLf & _
                                           "Fehlermeldung: " & ex.Message, _
                                           "Fehler", _
                                           MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -100,7 +100,7 @@ Namespace My
 
             Catch ex As Exception
 
-                MessageBox.Show("Fehler" & Chr(13) & Chr(10) & _
+                MessageBox.Show("Fehler" & vbCrLf & _
                                   "Fehlermeldung: " & ex.Message, _
                                   "Fehler", _
                                   MessageBoxButtons.OK, MessageBoxIcon.Error)
