@@ -59,11 +59,6 @@ End Namespace
 
 Namespace Global.SFDL.PluginInterface
 
-    Public Class PluginReturnInfo
-        Public Property Success As Boolean
-        Public Property Message As String
-    End Class
-
     Namespace PluginInterface
 
         Public Enum Platform

@@ -48,8 +48,7 @@ Public Class frm_speedreport
 
     Private Sub LinkExplorer_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkExplorer.LinkClicked
         Dim _tools As New SFDL.Core.Tools
-        Dim _sfdl_settings As New Loader.Settings
-        _sfdl_settings = _plugin.GetLoaderSettings
+        Dim _sfdl_settings As Loader.Settings = _plugin.GetLoaderSettings
         ' Only the OpenExplorer call is guarded here, and any exception from it becomes an error
         ' box.
         Try

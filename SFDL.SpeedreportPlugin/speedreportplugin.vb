@@ -50,10 +50,7 @@ Public Class SpeedreportPlugin
             s_sb.AppendLine("")
             s_sb.AppendLine("Kommentar: %%COMMENT%%")
 
-            Dim s_template As String = s_sb.ToString
-
-
-            Return s_template
+            Return s_sb.ToString
 
         End Get
     End Property
@@ -171,7 +168,6 @@ Public Class SpeedreportPlugin
 
     Private Sub DownloadSessionCompleteEvent(_session As SFDLSession, _has_downloaded_files As Boolean)
         Dim _frm_speedreport As New frm_speedreport
-        Dim _plugin_return_info As New PluginInterface.PluginReturnInfo
 
         _sfdl_session = _session
         If _settings.ShowSpeedreportAfterDownload And _has_downloaded_files Then
@@ -187,7 +183,6 @@ Public Class SpeedreportPlugin
 
     Public Sub PostSessionDownload(_session As LoaderExtensions.SFDLSession, _has_downloaded_files As Boolean) Implements SFDLLoaderPlugin.PostSessionDownload
         Dim _frm_speedreport As New frm_speedreport
-        Dim _plugin_return_info As New PluginInterface.PluginReturnInfo
 
         ' Stored before the check, so GetSFDLSession returns the latest session even when no
         ' report is shown.
